@@ -373,8 +373,9 @@ Partial Public Class Form1
                         '=================================================================================================
                         DataGridView2.Columns.Clear()
                         DataGridView2.Columns.Add("XX", "Total Min")
-                        ' No row is added here; the result goes into row 0, the grid's new-row
-                        ' entry, which the output loop still writes.
+                        ' A row is added for the result, since a value written into the new-row
+                        ' entry does not stay there under Mono.
+                        DataGridView2.Rows.Add()
                         DataGridView2.Rows(0).Cells(0).Value = Max2
 
                     Case "Total Maximum Value"
@@ -387,8 +388,9 @@ Partial Public Class Form1
                         Next
                         DataGridView2.Columns.Clear()
                         DataGridView2.Columns.Add("XX", "Total Max")
-                        ' As in the total minimum case, the single result is written into row 0
-                        ' without adding a row.
+                        ' As in the total minimum case, the single result is written into an
+                        ' added row 0.
+                        DataGridView2.Rows.Add()
                         DataGridView2.Rows(0).Cells(0).Value = Max2
 
                     Case "Total Minimum N-day Value"
@@ -574,9 +576,8 @@ Partial Public Class Form1
                     bhk = bhk & DataGridView2.Columns(colimnli).HeaderText & ControlChars.Tab
                 Next : SW2.WriteLine(bhk) : bhk = ""
 
-                ' Loops up to Rows.Count - 1 inclusive, so the grid's last row, treated elsewhere
-                ' as the new-row entry, is written too. This is the row that holds the total
-                ' minimum and maximum results.
+                ' Loops up to Rows.Count - 1 inclusive, so the grid's last row, the new-row
+                ' entry, is written too, as an empty line.
                 For rowsato = 0 To DataGridView2.Rows.Count - 1
                     For colimnli = 0 To DataGridView2.Columns.Count - 1
                         bhk = bhk & DataGridView2.Rows(rowsato).Cells(colimnli).Value & ControlChars.Tab

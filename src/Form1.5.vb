@@ -25,7 +25,7 @@ Partial Public Class Form1
                 ' row just before it.
                 Varta = DataGridView5.Rows.Count - 2
                 DataGridView5.Rows(Varta).Cells(0).Value = item
-                Varte = Split(item, "\")
+                Varte = Split(item, Path.DirectorySeparatorChar)
                 ' The output name is "Out_" plus the last path segment, and the folder derivation
                 ' below depends on that prefix length.
                 DataGridView5.Rows(Varta).Cells(2).Value = "Out_" & Varte(UBound(Varte))
@@ -33,8 +33,8 @@ Partial Public Class Form1
                 Dim Varhe As String = DataGridView5.Rows(Varta).Cells(0).Value
                 Dim str As String = Varhe
                 ' The folder is cut from the full path by the length of the output name less its
-                ' 4-character "Out_" prefix, keeping the trailing backslash. For "C:\data\a.txt"
-                ' (13) and "Out_a.txt" (9), 13 - 9 + 4 = 8 gives "C:\data\".
+                ' 4-character "Out_" prefix, keeping the trailing path separator. For
+                ' "C:\data\a.txt" (13) and "Out_a.txt" (9), 13 - 9 + 4 = 8 gives "C:\data\".
                 DataGridView5.Rows(Varta).Cells(1).Value = str.Substring(0, Varhe.Length - VarOT.Length + 4)
                 DataGridView5.Rows(Varta).Selected = True
             Next
@@ -57,23 +57,23 @@ Partial Public Class Form1
             DataGridView5.Rows(varRow).Cells(0).Value = OpenFileDialog1.FileName
             Dim str As String
             Dim Varte() As String
-            Varte = Split(OpenFileDialog1.FileName.ToString, "\")
+            Varte = Split(OpenFileDialog1.FileName.ToString, Path.DirectorySeparatorChar)
             DataGridView5.Rows(varRow).Cells(2).Value = "Out_" & Varte(UBound(Varte))
             Dim g As String = OpenFileDialog1.FileName
             Dim g1 As String = DataGridView5.Rows(varRow).Cells(2).Value
             str = g
             ' Same derivation as in the file picker: path length minus the output name length plus
-            ' 4 leaves the folder with its backslash.
+            ' 4 leaves the folder with its path separator.
             DataGridView5.Rows(varRow).Cells(1).Value = str.Substring(0, g.Length - g1.Length + 4)
         ElseIf varColumn = 1 Then
             If DataGridView5.Rows(varRow).Cells(1).Value <> "" Then
-                FolderBrowserDialog1.SelectedPath = DataGridView5.Rows(varRow).Cells(0).Value
+                FolderBrowserDialog1.SelectedPath = DataGridView5.Rows(varRow).Cells(1).Value
             End If
             FolderBrowserDialog1.ShowDialog()
             Dim t1 As String = FolderBrowserDialog1.SelectedPath
-            ' The folder always ends with a backslash, matching the folder derived from the file
-            ' path.
-            DataGridView5.Rows(varRow).Cells(1).Value = t1 & "\"
+            ' The folder always ends with the path separator, matching the folder derived from the
+            ' file path.
+            DataGridView5.Rows(varRow).Cells(1).Value = t1 & Path.DirectorySeparatorChar
         End If
         DataGridView5.SelectAll()
         DataGridView5.Select()
@@ -88,7 +88,7 @@ Partial Public Class Form1
         If Not Out_Path = "" Then
             ' The upper bound Count - 2 leaves out the grid's last row, the empty new-row entry.
             For i As Integer = 0 To DataGridView5.Rows.Count - 2 Step +1
-                DataGridView5.Rows(i).Cells(1).Value = Out_Path & "\"
+                DataGridView5.Rows(i).Cells(1).Value = Out_Path & Path.DirectorySeparatorChar
             Next
             DataGridView5.SelectAll()
         End If

@@ -96,6 +96,7 @@ Partial Public Class Form1
         ' result column remains.
         DataGridView2.Columns.Clear()
         DataGridView2.Columns.Add("XX", "Total Min")
+        DataGridView2.Rows.Add()
         DataGridView2.Rows(0).Cells(0).Value = min
         Me.Text = bef
         Chart1.Visible = False
@@ -122,6 +123,7 @@ Partial Public Class Form1
         Next
         DataGridView2.Columns.Clear()
         DataGridView2.Columns.Add("XX", "Total Max")
+        DataGridView2.Rows.Add()
         DataGridView2.Rows(0).Cells(0).Value = max
         Me.Text = bef
         Chart1.Visible = False
