@@ -9,8 +9,8 @@ Public Class DataTests
         Dim thread As New Thread(Sub()
                                      Dim timer As New Windows.Forms.Timer With {.Interval = 200}
                                      AddHandler timer.Tick, Sub()
-                                                                Dim form = Application.OpenForms.OfType(Of AMn.Form1)().FirstOrDefault()
-                                                                If form Is Nothing Then Return
+                                                                Dim form = AMn.My.MyProject.Forms.Form1
+                                                                If form Is Nothing OrElse Not form.Visible Then Return
                                                                 timer.Stop()
                                                                 title = form.Text
                                                                 tab = form.TabControl1.SelectedTab.Text

@@ -21,6 +21,11 @@ Public Class GraphTests
                      Assert.True(form.ToolStripButton3.Checked)
                      Assert.False(form.ResultGraphToolStripMenuItem.Checked OrElse form.ToolStripButton9.Checked)
                      Assert.False(form.ToolStripDropDownButton1.Available OrElse form.ToolStripButton25.Available)
+                     form.ToolStripButton8.PerformClick()
+                     Assert.True(form.TabControl1.SelectedIndex = 1 AndAlso form.ResultTableToolStripMenuItem.Checked AndAlso form.ToolStripButton8.Checked)
+                     form.ToolStripButton7.PerformClick()
+                     Assert.True(form.TabControl1.SelectedIndex = 0 AndAlso form.InputDataToolStripMenuItem.Checked AndAlso form.ToolStripButton7.Checked)
+                     Assert.False(form.ResultTableToolStripMenuItem.Checked OrElse form.ToolStripButton8.Checked)
                  End Sub)
     End Sub
 

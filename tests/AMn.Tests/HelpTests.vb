@@ -28,6 +28,7 @@ Public Class HelpTests
     <Fact>
     Sub UsersManualMissingShowsAMessage()
         Dim manual = Path.Combine(Path.GetDirectoryName(GetType(AMn.Form1).Assembly.Location), "AMn 2.1 - User's Manual.pdf")
+        File.Delete(manual & ".away")
         File.Move(manual, manual & ".away")
         Try
             WithForm(Sub(form)

@@ -91,20 +91,34 @@ Public Class ManagerTests
                  End Sub)
     End Sub
 
-    ' The N-day calculations name N in the header and read it from the row.
+    ' Each calculation writes its name, the input file, N for the N-day ones, then its table.
     <Fact>
-    Sub BatchHeaderOfAnNdayCalculationNamesN()
-        Dim folder = Inputs("a.txt")
+    Sub EachBatchCalculationWritesItsHeaderAndTable()
+        Dim folder = NewFolder(), input = Path.Combine(folder, "a.txt"), output = Path.Combine(folder, "Out_a.txt")
+        File.WriteAllLines(input, {"Date" & vbTab & "Q", "1990-12-30" & vbTab & "4", "1990-12-31" & vbTab & "9", "1991-01-01" & vbTab & "6", "1991-01-02" & vbTab & "2", "1991-01-03" & vbTab & "8"})
+        Dim n = "N: 2 Days"
+        Dim expected As New Dictionary(Of String, String()) From {
+            {"Annual Minimum Values", {"Year|Min Value", "1990|4"}},
+            {"Annual Maximum Values", {"Year|Max Value", "1990|9"}},
+            {"Annual Minimum N-day Values", {n, "Year|AMn|Date Start|Date End|Min|Max", "1990|" & 6.5D & "|1990-12-30|1990-12-31|4|9"}},
+            {"Annual Maximum N-day Values", {n, "Year|AMn|Date Start|Date End|Min|Max", "1990|" & 7.5D & "|1990-12-31|1991-01-01|6|9"}},
+            {"Total Minimum Value", {"Total Min", "2"}},
+            {"Total Maximum Value", {"Total Max", "9"}},
+            {"Total Minimum N-day Value", {n, "Date Start|Date End|AMn|Min|Max", "1991-01-01|1991-01-02|4|2|6"}},
+            {"Total Maximum N-day Value", {n, "Date Start|Date End|AMn|Min|Max", "1990-12-31|1991-01-01|" & 7.5D & "|6|9"}}}
         WithForm(Sub(form)
                      form.ToolStripButton3.PerformClick()
-                     Answer(Pick(folder, "a.txt"), Type("2"), Click("Yes"), Click("OK"))
+                     Answer(Pick(folder, "a.txt"), Type("2"))
                      form.Button1.PerformClick()
                      form.Button5.PerformClick()
-                     form.ComboBox1.SelectedItem = "Total Minimum N-day Value"
-                     form.Button2.PerformClick()
-                     Assert.Equal({"Total Minimum N-day Value", "Input File: " & Path.Combine(folder, "a.txt"), "N: 2 Days", "Date Start" & vbTab & "Date End" & vbTab & "AMn" & vbTab & "Min" & vbTab & "Max" & vbTab,
-                                   "1990-01-01" & vbTab & "1990-01-02" & vbTab & 6.5D.ToString() & vbTab & "4" & vbTab & "9" & vbTab, vbTab & vbTab & vbTab & vbTab & vbTab},
-                                  File.ReadAllLines(Path.Combine(folder, "Out_a.txt")))
+                     For Each calculation In expected.Keys
+                         form.ComboBox1.SelectedItem = calculation
+                         Answer(Click("Yes"), Click("OK"))
+                         form.Button2.PerformClick()
+                         Dim lines = File.ReadAllLines(output)
+                         Dim table = expected(calculation).Select(Function(l) If(l = n, l, l.Replace("|", vbTab) & vbTab))
+                         Assert.Equal({calculation, "Input File: " & input}.Concat(table), lines.Take(lines.Length - 1))
+                     Next
                  End Sub)
     End Sub
 End Class

@@ -27,7 +27,7 @@ Friend Module Ui
                                  End Sub)
         thread.SetApartmentState(ApartmentState.STA)
         thread.Start()
-        Assert.True(thread.Join(120000), "the form did not finish in time")
+        Assert.True(thread.Join(60000), "the form did not finish in time")
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
@@ -46,7 +46,12 @@ Friend Module Ui
                                    Dim message = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                    Dim label = All(dialog).OfType(Of Label)().FirstOrDefault()
                                    Shown.Add(If(message IsNot Nothing, CStr(message.GetValue(dialog)), If(label IsNot Nothing, label.Text, dialog.Text)))
-                                   If Answers.Count > 0 Then Answers.Dequeue()(dialog) Else dialog.Close()
+                                   Try
+                                       If Answers.Count > 0 Then Answers.Dequeue()(dialog) Else dialog.Close()
+                                   Catch ex As Exception
+                                       Shown.Add("no answer fits: " & ex.Message)
+                                       dialog.Close()
+                                   End Try
                                End Sub
         timer.Start()
         Return timer
