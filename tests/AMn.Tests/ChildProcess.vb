@@ -3,7 +3,7 @@
 ' exits with 3 once the main window has closed.
 Module ChildProcess
     Sub Main(args As String())
-        Dim timer As New Timer With {.Interval = 200}
+        Dim timer As New Windows.Forms.Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
                                    Dim form = Application.OpenForms.OfType(Of AMn.Form1)().FirstOrDefault()
                                    If form Is Nothing Then Return

@@ -1,5 +1,3 @@
-Imports System.Threading
-
 ' Jobs 1 to 4 and 13: the start, opening and closing data, closing the program, saving the result.
 Public Class DataTests
 

@@ -1,5 +1,3 @@
-Imports System.Drawing
-
 ' Jobs 14 to 17: the views, and the graph's tools.
 Public Class GraphTests
 

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Threading
-
 ' Drives the program's own Form1 (its default instance, as the start makes it) on a thread of its
 ' own, and answers the dialogs it opens from a WinForms Timer, as a person would.
 Friend Module Ui
