@@ -55,7 +55,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             If ChartAreas.Count = 0 OrElse plot.Width < 10 OrElse plot.Height < 10 Then Return
             Dim axisX = ChartAreas(0).AxisX, axisY = ChartAreas(0).AxisY
             Dim low, high As Double
-            If Not YRange(low, high) Then low = 0 : high = 1
+            If Not YRange(low, high) Then high = 1
             low = axisY.Minimum
             Dim logarithmic = axisY.IsLogarithmic AndAlso low > 0
             If logarithmic Then low = Math.Log10(low) : high = Math.Log10(Math.Max(high, 10 ^ low))
