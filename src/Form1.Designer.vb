@@ -462,9 +462,11 @@ Partial Class Form1
         Me.DataGridView5.TabIndex = 6
         Me.Column9.HeaderText = "Input File"
         Me.Column9.Name = "Column9"
+        Me.Column9.ReadOnly = True
         Me.Column9.Width = 300
         Me.Column10.HeaderText = "Output Folder"
         Me.Column10.Name = "Column10"
+        Me.Column10.ReadOnly = True
         Me.Column10.Width = 250
         Me.Column11.HeaderText = "Output File Name"
         Me.Column11.Name = "Column11"
@@ -476,17 +478,19 @@ Partial Class Form1
         '
         Me.ProgressBar1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.ProgressBar1.Location = New System.Drawing.Point(8, 474)
+        Me.ProgressBar1.Location = New System.Drawing.Point(180, 474)
         Me.ProgressBar1.Name = "ProgressBar1"
-        Me.ProgressBar1.Size = New System.Drawing.Size(700, 20)
+        Me.ProgressBar1.Size = New System.Drawing.Size(704, 20)
         Me.ProgressBar1.TabIndex = 7
         '
         'Label4
         '
-        Me.Label4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(715, 477)
+        Me.Label4.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Label4.Location = New System.Drawing.Point(0, 469)
         Me.Label4.Name = "Label4"
+        Me.Label4.Padding = New System.Windows.Forms.Padding(8, 0, 0, 0)
+        Me.Label4.Size = New System.Drawing.Size(892, 34)
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.Label4.Visible = False
         '
         'StatusStrip1

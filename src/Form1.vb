@@ -7,7 +7,7 @@ Partial Public Class Form1
 
     Private Sub OpenDataToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenDataToolStripMenuItem.Click
         On Error Resume Next
-        OpenFileDialog1.Filter = "Text document (*.txt)|*.TXT"
+        OpenFileDialog1.Filter = "Text document (*.txt)|*.txt"
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.Title = "Open Outflow Data"
         OpenFileDialog1.ShowDialog()

@@ -47,7 +47,13 @@ Public Class ManagerTests
     Sub DoubleClickChangesTheInputOrFolderCell()
         Dim folder = Inputs("a.txt", "c.txt"), outDir = NewFolder()
         Dim sep = Path.DirectorySeparatorChar
-        Dim doubleClick = Sub(grid As DataGridView, column As Integer) GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(column, 0)})
+        ' Under Mono a double-click also starts the cell's edit; the edit ends after the handler.
+        Dim doubleClick = Sub(grid As DataGridView, column As Integer)
+                              grid.CurrentCell = grid.Rows(0).Cells(column)
+                              grid.BeginEdit(False)
+                              GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(column, 0)})
+                              grid.EndEdit()
+                          End Sub
         WithForm(Sub(form)
                      form.ToolStripButton3.PerformClick()
                      Answer(Pick(folder, "a.txt"), Type(Path.Combine(folder, "c.txt")), Choose(form, outDir))
@@ -86,6 +92,8 @@ Public Class ManagerTests
                                       File.ReadAllLines(Path.Combine(folder, "Out_" & name)))
                      Next
                      Assert.Equal("2 Input Files From 2", form.Label4.Text)
+                     Assert.False(form.Label4.Bounds.IntersectsWith(form.DataGridView5.Bounds), "the file count lies under the list")
+                     Assert.True(form.TabPage4.ClientRectangle.Contains(form.Label4.Bounds))
                      Assert.Equal("Calculation completed.", Shown.Last())
                      Assert.Equal("AMn 2.1", form.Text)
                  End Sub)

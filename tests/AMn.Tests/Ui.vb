@@ -93,9 +93,20 @@ Friend Module Ui
         Return folder
     End Function
 
-    ' Opens a file through Menu > Open Data, as the user does.
+    ' Opens a file through Menu > Open Data, as the user does: into its folder, then its name
+    ' picked from the dialog's list, which a worker thread fills.
     Sub Open(form As AMn.Form1, file As String)
-        Answer(Type(file))
+        Answer(Sub(dialog)
+                   Type(Path.GetDirectoryName(file))(dialog)
+                   Dim list = All(dialog).OfType(Of ListView)().Single(), listed As ListViewItem = Nothing
+                   Dim giveUp = Date.Now.AddSeconds(10)
+                   Do While listed Is Nothing AndAlso Date.Now < giveUp
+                       Application.DoEvents()
+                       listed = list.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(item) item.Text = Path.GetFileName(file))
+                   Loop
+                   listed.Selected = True
+                   Click("Open")(dialog)
+               End Sub)
         form.OpenDataToolStripMenuItem.PerformClick()
     End Sub
 
