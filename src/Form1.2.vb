@@ -36,10 +36,9 @@ Partial Public Class Form1
 
         calc_st = DataGridView1.Rows(0).Cells(0).Value
 
-        ' The year count samples every 30th row and counts only increases. Dates must be sorted
-        ' ascending, and each year needs a sampled row. A daily series from 1990-01-01 to
-        ' 1992-12-31 gives 3.
-        For k = 0 To DataGridView1.Rows.Count - 2 Step 30
+        ' The year count reads every row and counts only increases. Dates must be sorted
+        ' ascending. A daily series from 1990-01-01 to 1992-12-31 gives 3.
+        For k = 0 To DataGridView1.Rows.Count - 2
 
             MIN_st = DataGridView1.Rows(k).Cells(0).Value
             If calc_st.Year < MIN_st.Year Then
@@ -139,9 +138,9 @@ Partial Public Class Form1
 
         For i = 0 To DataGridView2.Rows.Count - 1
             ' The loop reaches the blank new row. The > 0 test keeps it, and any zero or negative
-            ' value, off the chart.
+            ' value, off the chart; each shown point goes in after the ones before it.
             If DataGridView2.Rows(i).Cells(1).Value * 1 > 0 Then
-                Chart1.Series(2).Points.InsertXY(i, DataGridView2.Rows(i).Cells(0).Value.ToString, DataGridView2.Rows(i).Cells(1).Value.ToString)
+                Chart1.Series(2).Points.InsertXY(Chart1.Series(2).Points.Count, DataGridView2.Rows(i).Cells(0).Value.ToString, DataGridView2.Rows(i).Cells(1).Value.ToString)
             End If
         Next
 
@@ -195,7 +194,7 @@ Partial Public Class Form1
 
         calc_st = DataGridView1.Rows(0).Cells(0).Value
 
-        For k = 0 To DataGridView1.Rows.Count - 2 Step 30
+        For k = 0 To DataGridView1.Rows.Count - 2
 
             MIN_st = DataGridView1.Rows(k).Cells(0).Value
             If calc_st.Year < MIN_st.Year Then
@@ -283,7 +282,7 @@ Partial Public Class Form1
 
         For i = 0 To DataGridView2.Rows.Count - 1
             If DataGridView2.Rows(i).Cells(1).Value * 1 > 0 Then
-                Chart1.Series(2).Points.InsertXY(i, DataGridView2.Rows(i).Cells(0).Value.ToString, DataGridView2.Rows(i).Cells(1).Value.ToString)
+                Chart1.Series(2).Points.InsertXY(Chart1.Series(2).Points.Count, DataGridView2.Rows(i).Cells(0).Value.ToString, DataGridView2.Rows(i).Cells(1).Value.ToString)
             End If
         Next
 
@@ -375,14 +374,14 @@ Partial Public Class Form1
         start_date = DataGridView1.Rows(0).Cells(0).Value
         nyear_last = start_date.Year
 
-        ' Runs only to the last start whose N-day window still ends on the last data row. For
-        ' example, 100 data rows (Count 101) with N = 7 give a last start of 93, covering rows 93
-        ' to 99.
-        For i = 0 To DataGridView1.Rows.Count - (n_count + 1)
+        ' Windows start up to the last start whose N-day window still ends on the last data row.
+        ' For example, 100 data rows (Count 101) with N = 7 give a last start of 93, covering rows
+        ' 93 to 99. The loop runs one pass further, to 94.
+        For i = 0 To DataGridView1.Rows.Count - n_count
             start_date = DataGridView1.Rows(i).Cells(0).Value
-            ' A change in the start year closes the previous year. Its lowest average, window
-            ' dates and daily extremes are written before tracking restarts.
-            If (start_date.Year > nyear_last) And (nyear_last > 0) Then
+            ' A change in the start year, or the pass after the last window, closes the year. Its
+            ' lowest average, window dates and daily extremes are written before tracking restarts.
+            If (start_date.Year > nyear_last Or i = DataGridView1.Rows.Count - n_count) And (nyear_last > 0) And (i > 0) Then
                 With DataGridView2
                     .Rows.Add()
                     .Rows(.Rows.Count - 2).Cells(0).Value = nyear_last
@@ -454,7 +453,7 @@ Partial Public Class Form1
         With DataGridView2
             For s_row = 0 To .Rows.Count - 1
                 If .Rows(s_row).Cells(1).Value * 1 > 0 Then
-                    Chart1.Series(2).Points.InsertXY(s_row, .Rows(s_row).Cells(0).Value.ToString, .Rows(s_row).Cells(1).Value.ToString)
+                    Chart1.Series(2).Points.InsertXY(Chart1.Series(2).Points.Count, .Rows(s_row).Cells(0).Value.ToString, .Rows(s_row).Cells(1).Value.ToString)
                 End If
             Next
         End With

@@ -53,13 +53,14 @@ Partial Public Class Form1
             m_TempYear = year_temp.Year 'begin run year
             ' Only windows with step full days before the grid's trailing row are considered. For
             ' example, with Count 367 and step 7 the last start row is 359, and its window ends on
-            ' row 365.
-            For year_temp1 = 0 To Me.DataGridView1.Rows.Count - (step_input + 1)
+            ' row 365. The loop runs one pass further, to 360.
+            For year_temp1 = 0 To Me.DataGridView1.Rows.Count - step_input
                 year_temp = Me.DataGridView1.Rows(year_temp1).Cells(0).Value 'find year
                 ' A window belongs to the year of its first day, even if it runs into the next
-                ' year. A year's row is written only when the first window of a later year is
-                ' reached, using the best window found up to that point.
-                If year_temp.Year > m_TempYear And m_TempYear > 0 Then
+                ' year. A year's row is written when the first window of a later year is reached,
+                ' or on the pass after the last window, using the best window found up to that
+                ' point.
+                If (year_temp.Year > m_TempYear Or year_temp1 = Me.DataGridView1.Rows.Count - step_input) And m_TempYear > 0 And year_temp1 > 0 Then
                     With Me.DataGridView2
                         .Rows.Add()
                         ' Rows.Count - 2 addresses the row just added, which assumes the grid
@@ -137,9 +138,9 @@ Partial Public Class Form1
                 ' Multiplying by 1 forces a numeric comparison, so empty cells, including the
                 ' blank entry row, count as 0 and are left off the chart.
                 If .Rows(i).Cells(1).Value * 1 > 0 Then ' if no data, then don't add
-                    ' Each point goes in at table position i with the year text as X, so the chart
-                    ' order follows the table order.
-                    Chart1.Series(2).Points.InsertXY(i, .Rows(i).Cells(0).Value.ToString, (.Rows(i).Cells(1).Value.ToString))
+                    ' Each point goes in after the ones before it with the year text as X, so the
+                    ' chart order follows the table order.
+                    Chart1.Series(2).Points.InsertXY(Chart1.Series(2).Points.Count, .Rows(i).Cells(0).Value.ToString, (.Rows(i).Cells(1).Value.ToString))
                 End If
             Next
         End With
@@ -343,6 +344,8 @@ Partial Public Class Form1
                 System.IO.File.Delete(saveF.FileName)
             End If
             Output_temp = File.AppendText(saveF.FileName)
+            ' A file that cannot be written, for example one another program holds, is reported.
+            If Output_temp Is Nothing Then MsgBox(Err.Description, MsgBoxStyle.Critical)
             For o_tempColumn = 0 To lastColumn
                 o_temp = o_temp + Me.DataGridView2.Columns(o_tempColumn).HeaderText & vbTab
             Next o_tempColumn
@@ -362,6 +365,7 @@ Partial Public Class Form1
         ' The caption is reset from the opened data file name whether or not anything was saved.
         Me.Text = "AMn 2.1 - " & Path.GetFileNameWithoutExtension(Me.OpenFileDialog1.FileName.ToString)
         Me.Cursor = Cursors.Default
+        saveF.Dispose()
     End Sub
 
     Private Sub AboutAMn10ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutAMn10ToolStripMenuItem.Click

@@ -4,7 +4,8 @@ Partial Public Class Form1
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' Any statement that throws is skipped and execution carries on with the next one, so a
-        ' bad file, cell or conversion does not stop the batch.
+        ' bad file, cell or conversion does not stop the batch. An input file that cannot be read,
+        ' or an output file that cannot be written, is listed in the closing message.
         On Error Resume Next
 
         Dim Result As String
@@ -14,6 +15,7 @@ Partial Public Class Form1
         Dim i As Integer
         Dim InFFile As String
         Dim N As Integer
+        Dim NotDone As String = ""
         If Result = vbYes Then
 
             Dim NameFormer As String
@@ -48,7 +50,9 @@ Partial Public Class Form1
 
                 OpenFileDialog1.FileName = DataGridView5.Rows(i).Cells(0).Value.ToString
 
+                Err.Clear()
                 Dim SR As New System.IO.StreamReader(OpenFileDialog1.FileName.ToString)
+                If Err.Number <> 0 Then NotDone = NotDone & vbCrLf & InFFile : Continue For
                 Dim rstr As String = ""
                 Dim resz As String
                 ' The first line of the input is read and dropped as a header; data starts on the
@@ -85,10 +89,10 @@ Partial Public Class Form1
                         Mar = 1
                         '==============================================================
                         daL = DataGridView1.Rows(0).Cells(0).Value
-                        ' Counts the calendar years by sampling every 30th row and adding one each
+                        ' Counts the calendar years by reading every row and adding one each
                         ' time the year goes up. For example, data from 1990 to 1992 gives Mar =
                         ' 3.
-                        For rowL = 0 To DataGridView1.Rows.Count - 2 Step 30
+                        For rowL = 0 To DataGridView1.Rows.Count - 2
                             daL2 = DataGridView1.Rows(rowL).Cells(0).Value
                             If daL.Year < daL2.Year Then
                                 Mar = Mar + 1
@@ -143,8 +147,8 @@ Partial Public Class Form1
                         '==============================================================
                         daL = DataGridView1.Rows(0).Cells(0).Value
                         ' Same year count as the minimum case: one plus the number of year
-                        ' increases seen at every 30th row.
-                        For rowL = 0 To DataGridView1.Rows.Count - 2 Step 30
+                        ' increases seen over the rows.
+                        For rowL = 0 To DataGridView1.Rows.Count - 2
                             daL2 = DataGridView1.Rows(rowL).Cells(0).Value
                             If daL.Year < daL2.Year Then
                                 Mar = Mar + 1
@@ -228,13 +232,15 @@ Partial Public Class Form1
                         waly = jbst.Year
                         ' Only start rows up to Rows.Count - (N + 1) are scanned, so every window
                         ' lies fully inside the data. For example, with 10 data rows (Count 11)
-                        ' and N = 3, the last start is row 7, covering rows 7 to 9.
-                        For bh = 0 To DataGridView1.Rows.Count - (N + 1)
+                        ' and N = 3, the last start is row 7, covering rows 7 to 9. The loop runs
+                        ' one pass further, to 8.
+                        For bh = 0 To DataGridView1.Rows.Count - N
                             jbst = DataGridView1.Rows(bh).Cells(0).Value
                             ' Windows are grouped by the year of their start date. When the start
-                            ' year goes up, the best window of the previous year is written and
-                            ' the new year is seeded with the current window without a comparison.
-                            If jbst.Year > waly And waly > 0 Then
+                            ' year goes up, or on the pass after the last window, the best window of
+                            ' the year is written and the new year is seeded with the current window
+                            ' without a comparison.
+                            If (jbst.Year > waly Or bh = DataGridView1.Rows.Count - N) And waly > 0 And bh > 0 Then
                                 With DataGridView2
                                     .Rows.Add()
                                     .Rows(.Rows.Count - 2).Cells(0).Value = waly
@@ -315,12 +321,12 @@ Partial Public Class Form1
                         jbst = DataGridView1.Rows(0).Cells(0).Value
                         waly = jbst.Year
                         ' Same bound as the minimum case, so only windows that fit wholly inside
-                        ' the data are compared.
-                        For bh = 0 To DataGridView1.Rows.Count - (N + 1)
+                        ' the data are compared, and the pass after them writes the last year.
+                        For bh = 0 To DataGridView1.Rows.Count - N
                             jbst = DataGridView1.Rows(bh).Cells(0).Value
                             ' Same year grouping as the minimum case, except that it keeps the
                             ' highest window average.
-                            If jbst.Year > waly And waly > 0 Then
+                            If (jbst.Year > waly Or bh = DataGridView1.Rows.Count - N) And waly > 0 And bh > 0 Then
                                 With DataGridView2
                                     .Rows.Add()
                                     .Rows(.Rows.Count - 2).Cells(0).Value = waly
@@ -551,10 +557,13 @@ Partial Public Class Form1
                 MySaveDlg2.FileName = DataGridView5.Rows(i).Cells(1).Value.ToString & DataGridView5.Rows(i).Cells(2).Value.ToString
                 ' The old file is deleted first, so AppendText below starts a new file rather than
                 ' adding to an earlier run.
+                Err.Clear()
                 If System.IO.File.Exists(MySaveDlg2.FileName) = True Then System.IO.File.Delete(MySaveDlg2.FileName)
 
                 Dim SW2 As System.IO.StreamWriter = _
                 System.IO.File.AppendText(MySaveDlg2.FileName)
+                MySaveDlg2.Dispose()
+                If Err.Number <> 0 Then NotDone = NotDone & vbCrLf & InFFile : Continue For
 
                 ' Writes a header naming the mode, the input file and, for the N-day modes, N
                 ' before the table.
@@ -612,7 +621,11 @@ Partial Public Class Form1
             Me.Cursor = Cursors.Default
             ' Sets the fixed title, replacing the one restored from NameFormer just above.
             Me.Text = "AMn 2.1"
-            MsgBox("Calculation completed.", MsgBoxStyle.Information)
+            If NotDone = "" Then
+                MsgBox("Calculation completed.", MsgBoxStyle.Information)
+            Else
+                MsgBox("Calculation completed, except for these input files:" & NotDone, MsgBoxStyle.Exclamation)
+            End If
             Beep() : Beep()
         End If
 

@@ -53,7 +53,8 @@ Partial Public Class Form1
         If varColumn = 0 Then
             OpenFileDialog1.Title = "AMn"
             OpenFileDialog1.Multiselect = False
-            OpenFileDialog1.ShowDialog()
+            ' Cancel leaves the row as it was.
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             DataGridView5.Rows(varRow).Cells(0).Value = OpenFileDialog1.FileName
             Dim str As String
             Dim Varte() As String
@@ -69,7 +70,7 @@ Partial Public Class Form1
             If DataGridView5.Rows(varRow).Cells(1).Value <> "" Then
                 FolderBrowserDialog1.SelectedPath = DataGridView5.Rows(varRow).Cells(1).Value
             End If
-            FolderBrowserDialog1.ShowDialog()
+            If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             Dim t1 As String = FolderBrowserDialog1.SelectedPath
             ' The folder always ends with the path separator, matching the folder derived from the
             ' file path.
@@ -171,9 +172,9 @@ Partial Public Class Form1
         SaveFileDialog1.Title = "Save Graph"
         SaveFileDialog1.FileName = ""
         SaveFileDialog1.ShowDialog()
-        ' Only the exact lower-case extensions listed below write a file, and any other extension
+        ' Only the extensions listed below, in any case, write a file, and any other extension
         ' saves nothing.
-        Var_Chart_ext = Path.GetExtension(SaveFileDialog1.FileName.ToString)
+        Var_Chart_ext = Path.GetExtension(SaveFileDialog1.FileName.ToString).ToLower
         If Not SaveFileDialog1.FileName = "" Then
             ' Resume Next still reaches the cursor reset below if saving fails.
             Cursor = Cursors.WaitCursor
@@ -191,8 +192,12 @@ Partial Public Class Form1
                 Case ".tiff"
                     Chart1.SaveImage(SaveFileDialog1.FileName, ChartImageFormat.Tiff)
             End Select
+            ' A picture that cannot be written, for example in a folder without write access, is
+            ' reported.
+            If Err.Number <> 0 Then MsgBox("The graph was not saved: " & Err.Description, MsgBoxStyle.Critical)
             Cursor = Cursors.Default
         End If
+        SaveFileDialog1.Dispose()
     End Sub
 
     Private Sub ToolStripButton25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton25.Click

@@ -16,6 +16,9 @@ Partial Public Class Form1
         If OpenFileDialog1.FileName <> "" Then
             Me.Cursor = Cursors.WaitCursor
             Dim sr As New System.IO.StreamReader(OpenFileDialog1.FileName.ToString())
+            ' A file that cannot be opened, for example one another program holds, leaves the
+            ' loaded data as it was.
+            If sr Is Nothing Then Me.Cursor = Cursors.Default : MsgBox(Err.Description, MsgBoxStyle.Critical) : Exit Sub
             Dim text As String = ""
             Dim separator() As String
             Dim stringod As String
@@ -31,6 +34,8 @@ Partial Public Class Form1
                 separator = text.Split(ControlChars.Tab)
                 DataGridView1.Rows.Add()
                 stringod = separator(0).ToString
+                ' A line without a tab leaves the flow empty, not the previous row's.
+                stringdo = ""
                 stringdo = separator(1).ToString
                 ' The grid keeps an empty new-row entry at the end, so the row just added sits at
                 ' Count - 2, not Count - 1.

@@ -37,6 +37,18 @@ Public Class CalculationTests
                  End Sub)
     End Sub
 
+    ' A year of zero flow is left off the graph; the years after it stay.
+    <Fact>
+    Sub AnnualValuesOfZeroAreLeftOffTheGraph()
+        WithForm(Sub(form)
+                     Open(form, FlowFile(#12/31/1989#, Enumerable.Range(0, 367).Select(Function(d) If(d = 0, 5D, If(d = 366, 7D, 0D)))))
+                     For Each calculation In {form.AnualMinimumValueToolStripMenuItem, form.AnualMaximumValueToolStripMenuItem}
+                         calculation.PerformClick()
+                         Assert.Equal({"1989", "1991"}, form.Chart1.Series(2).Points.Select(Function(p) p.AxisLabel))
+                     Next
+                 End Sub)
+    End Sub
+
     <Fact>
     Sub AnnualMaximumValues()
         WithForm(Sub(form)
@@ -48,7 +60,7 @@ Public Class CalculationTests
                  End Sub)
     End Sub
 
-    ' A window belongs to the year of its first day; a year is written once the next year starts.
+    ' A window belongs to the year of its first day; the last year is written too.
     <Fact>
     Sub AnnualMinimumNdayValues()
         WithForm(Sub(form)
@@ -56,8 +68,9 @@ Public Class CalculationTests
                      Answer(Type("3"))
                      form.AnualMinimumNdayValueToolStripMenuItem.PerformClick()
                      Assert.Equal({"Year" & vbTab & "AMn" & vbTab & "Date Start" & vbTab & "Date End" & vbTab & "Min" & vbTab & "Max",
-                                   "1990" & vbTab & 3.33D.ToString() & vbTab & "1990-12-31" & vbTab & "1991-01-02" & vbTab & "3" & vbTab & "4"}, Table(form.DataGridView2))
-                     Assert.Equal(1, form.Chart1.Series(2).Points.Count)
+                                   "1990" & vbTab & 3.33D.ToString() & vbTab & "1990-12-31" & vbTab & "1991-01-02" & vbTab & "3" & vbTab & "4",
+                                   "1991" & vbTab & "2" & vbTab & "1991-01-04" & vbTab & "1991-01-06" & vbTab & "2" & vbTab & "2"}, Table(form.DataGridView2))
+                     Assert.Equal(2, form.Chart1.Series(2).Points.Count)
                  End Sub)
     End Sub
 
@@ -69,6 +82,7 @@ Public Class CalculationTests
                      Answer(Type("3"))
                      form.AnualMaximumNdayValueToolStripMenuItem.PerformClick()
                      Assert.Equal("1990" & vbTab & "6" & vbTab & "1990-12-26" & vbTab & "1990-12-28" & vbTab & "4" & vbTab & "9", Table(form.DataGridView2)(1))
+                     Assert.Equal("1991" & vbTab & 4.67D.ToString() & vbTab & "1991-01-01" & vbTab & "1991-01-03" & vbTab & "3" & vbTab & "7", Table(form.DataGridView2)(2))
                      Assert.Equal("Annual Maximum N-day Values", form.Chart1.Series(2).Name)
                  End Sub)
     End Sub

@@ -31,6 +31,10 @@ Public Class DataTests
                      Open(form, file)
                      Assert.Equal({"Date" & vbTab & "Flow", "1990-01-01" & vbTab & 12.5D.ToString(), "1990-01-02" & vbTab & "7", "1990-01-03" & vbTab & "9"}, Table(form.DataGridView1))
                      Assert.Equal("AMn 2.1 - flows", form.Text)
+                     ' A line without a tab gets no flow of its own.
+                     IO.File.WriteAllLines(file, {"Date" & vbTab & "Q", "1990-01-01" & vbTab & "4", "1990-01-02", "1990-01-03" & vbTab & "9"})
+                     Open(form, file)
+                     Assert.Equal("1990-01-02" & vbTab, Table(form.DataGridView1)(2))
                  End Sub)
     End Sub
 
@@ -45,12 +49,20 @@ Public Class DataTests
                  End Sub)
     End Sub
 
+    ' Cancelled, or a file that another program holds: the loaded data stays.
     <Fact>
     Sub OpenDataCancelledChangesNothing()
         WithForm(Sub(form)
                      Open(form, FlowFile(#1/1/1990#, {12D, 7D}))
                      Answer(Click("Cancel"))
                      form.ToolStripButton4.PerformClick()
+                     Assert.Equal(3, form.DataGridView1.Rows.Count)
+                     Assert.Equal("AMn 2.1 - flows", form.Text)
+                     Dim held = Path.Combine(NewFolder(), "held.txt")
+                     Using IO.File.Open(held, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+                         Open(form, held)
+                     End Using
+                     Assert.Contains(held, Shown.Last())
                      Assert.Equal(3, form.DataGridView1.Rows.Count)
                      Assert.Equal("AMn 2.1 - flows", form.Text)
                  End Sub)

@@ -43,24 +43,31 @@ Public Class ManagerTests
                  End Sub)
     End Sub
 
+    ' A dialog cancelled leaves the row as it was.
     <Fact>
     Sub DoubleClickChangesTheInputOrFolderCell()
-        Dim folder = Inputs("a.txt", "c.txt"), outDir = NewFolder()
+        Dim folder = Inputs("a.txt", "b.txt", "c.txt"), outDir = NewFolder()
         Dim sep = Path.DirectorySeparatorChar
         ' Under Mono a double-click also starts the cell's edit; the edit ends after the handler.
-        Dim doubleClick = Sub(grid As DataGridView, column As Integer)
-                              grid.CurrentCell = grid.Rows(0).Cells(column)
+        Dim doubleClick = Sub(grid As DataGridView, row As Integer, column As Integer)
+                              grid.CurrentCell = grid.Rows(row).Cells(column)
                               grid.BeginEdit(False)
-                              GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(column, 0)})
+                              GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(column, row)})
                               grid.EndEdit()
                           End Sub
         WithForm(Sub(form)
                      form.ToolStripButton3.PerformClick()
-                     Answer(Pick(folder, "a.txt"), Type(Path.Combine(folder, "c.txt")), Choose(form, outDir))
+                     Answer(Pick(folder, "a.txt", "b.txt"))
                      form.Button1.PerformClick()
-                     doubleClick(form.DataGridView5, 0)
+                     Dim listed = Table(form.DataGridView5)
+                     For Each cell In {(0, 0), (1, 0), (0, 1)}
+                         doubleClick(form.DataGridView5, cell.Item1, cell.Item2)
+                     Next
+                     Assert.Equal(listed, Table(form.DataGridView5))
+                     Answer(Type(Path.Combine(folder, "c.txt")), Choose(form, outDir))
+                     doubleClick(form.DataGridView5, 0, 0)
                      Assert.Equal(folder & sep & "c.txt" & vbTab & folder & sep & vbTab & "Out_c.txt" & vbTab, Table(form.DataGridView5)(1))
-                     doubleClick(form.DataGridView5, 1)
+                     doubleClick(form.DataGridView5, 0, 1)
                      Assert.Equal(outDir & sep, form.DataGridView5.Rows(0).Cells(1).Value)
                  End Sub)
     End Sub
@@ -99,6 +106,25 @@ Public Class ManagerTests
                  End Sub)
     End Sub
 
+    ' An input that cannot be read, or an output that cannot be written, is named at the end;
+    ' the other files are still done.
+    <Fact>
+    Sub RunTheBatchNamesTheFilesNotDone()
+        Dim folder = Inputs("a.txt", "b.txt", "c.txt")
+        WithForm(Sub(form)
+                     form.ToolStripButton3.PerformClick()
+                     Answer(Pick(folder, "a.txt", "b.txt", "c.txt"))
+                     form.Button1.PerformClick()
+                     form.ComboBox1.SelectedItem = "Total Maximum Value"
+                     form.DataGridView5.Rows(0).Cells(1).Value = Path.Combine(folder, "missing") & Path.DirectorySeparatorChar
+                     File.Delete(Path.Combine(folder, "b.txt"))
+                     Answer(Click("Yes"), Click("OK"))
+                     form.Button2.PerformClick()
+                     Assert.Equal("Calculation completed, except for these input files:" & vbCrLf & Path.Combine(folder, "a.txt") & vbCrLf & Path.Combine(folder, "b.txt"), Shown.Last())
+                     Assert.Equal({"Out_c.txt"}, Directory.GetFiles(folder, "Out_*").Select(Function(f) Path.GetFileName(f)))
+                 End Sub)
+    End Sub
+
     ' Each calculation writes its name, the input file, N for the N-day ones, then its table.
     <Fact>
     Sub EachBatchCalculationWritesItsHeaderAndTable()
@@ -106,10 +132,10 @@ Public Class ManagerTests
         File.WriteAllLines(input, {"Date" & vbTab & "Q", "1990-12-30" & vbTab & "4", "1990-12-31" & vbTab & "9", "1991-01-01" & vbTab & "6", "1991-01-02" & vbTab & "2", "1991-01-03" & vbTab & "8"})
         Dim n = "N: 2 Days"
         Dim expected As New Dictionary(Of String, String()) From {
-            {"Annual Minimum Values", {"Year|Min Value", "1990|4"}},
-            {"Annual Maximum Values", {"Year|Max Value", "1990|9"}},
-            {"Annual Minimum N-day Values", {n, "Year|AMn|Date Start|Date End|Min|Max", "1990|" & 6.5D & "|1990-12-30|1990-12-31|4|9"}},
-            {"Annual Maximum N-day Values", {n, "Year|AMn|Date Start|Date End|Min|Max", "1990|" & 7.5D & "|1990-12-31|1991-01-01|6|9"}},
+            {"Annual Minimum Values", {"Year|Min Value", "1990|4", "1991|2"}},
+            {"Annual Maximum Values", {"Year|Max Value", "1990|9", "1991|8"}},
+            {"Annual Minimum N-day Values", {n, "Year|AMn|Date Start|Date End|Min|Max", "1990|" & 6.5D & "|1990-12-30|1990-12-31|4|9", "1991|4|1991-01-01|1991-01-02|2|6"}},
+            {"Annual Maximum N-day Values", {n, "Year|AMn|Date Start|Date End|Min|Max", "1990|" & 7.5D & "|1990-12-31|1991-01-01|6|9", "1991|5|1991-01-02|1991-01-03|2|8"}},
             {"Total Minimum Value", {"Total Min", "2"}},
             {"Total Maximum Value", {"Total Max", "9"}},
             {"Total Minimum N-day Value", {n, "Date Start|Date End|AMn|Min|Max", "1991-01-01|1991-01-02|4|2|6"}},
