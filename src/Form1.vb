@@ -15,14 +15,14 @@ Partial Public Class Form1
         ' was cancelled.
         If OpenFileDialog1.FileName <> "" Then
             Me.Cursor = Cursors.WaitCursor
-            Dim sr As New System.IO.StreamReader(OpenFileDialog1.FileName.ToString())
+            Dim sr As New System.IO.StreamReader(OpenFileDialog1.FileName)
             ' A file that cannot be opened, for example one another program holds, leaves the
             ' loaded data as it was.
             If sr Is Nothing Then Me.Cursor = Cursors.Default : MsgBox(Err.Description, MsgBoxStyle.Critical) : Exit Sub
             Dim text As String = ""
-            Dim separator() As String
-            Dim stringod As String
-            Dim stringdo As String
+            Dim fields() As String
+            Dim time As String
+            Dim flow As String
             ' The first line of the file is a header and is discarded. The second read fetches the
             ' first data row.
             text = sr.ReadLine
@@ -31,16 +31,16 @@ Partial Public Class Form1
             While (text IsNot Nothing)
                 ' Only the first two tab-separated fields, time and flow, are kept. Any further
                 ' fields on the line are ignored.
-                separator = text.Split(ControlChars.Tab)
+                fields = text.Split(ControlChars.Tab)
                 DataGridView1.Rows.Add()
-                stringod = separator(0).ToString
+                time = fields(0)
                 ' A line without a tab leaves the flow empty, not the previous row's.
-                stringdo = ""
-                stringdo = separator(1).ToString
+                flow = ""
+                flow = fields(1)
                 ' The grid keeps an empty new-row entry at the end, so the row just added sits at
                 ' Count - 2, not Count - 1.
-                DataGridView1.Rows(DataGridView1.Rows.Count - 2).Cells(0).Value = stringod
-                DataGridView1.Rows(DataGridView1.Rows.Count - 2).Cells(1).Value = stringdo
+                DataGridView1.Rows(DataGridView1.Rows.Count - 2).Cells(0).Value = time
+                DataGridView1.Rows(DataGridView1.Rows.Count - 2).Cells(1).Value = flow
                 text = sr.ReadLine
             End While
             sr.Close()
@@ -54,7 +54,7 @@ Partial Public Class Form1
         Dim reply As String = MsgBox("Can you really clear all data from aplication?", _
         MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
         If reply = vbYes Then
-            Me.Text = My.Application.Info.Title.ToString + " 1.0"
+            Me.Text = My.Application.Info.Title + " 1.0"
             DataGridView1.Rows.Clear()
             ' Columns are cleared rather than rows, because each calculation adds its own result
             ' column.
