@@ -10,40 +10,36 @@ Partial Public Class Form1
 
         Dim i As Integer ' row pointer ;
         Dim i2 As Integer  ' year pointer ;
-        Dim ii As Integer
 
         Dim k As Integer  ' current row ;
-        Dim kk As Integer
-        Dim MIN_st As DateTime
+        Dim row_date As DateTime
 
         Dim year_first As Integer
         Dim year_length As Integer
 
-        Dim year_now As String
-
         ' The title is saved here and restored before the chart is built.
-        Dim mms As String = Me.Text
+        Dim h_Caption As String = Me.Text
         Me.Text = "AMn 2.1 - Processing..."
         Cursor = Cursors.WaitCursor
 
         Dim min_val As Decimal
         Dim temp As Decimal
-        Dim calc_st As DateTime
+        Dim year_start As DateTime
 
-        Dim todo As String
+        Dim forecast_params As String
 
         year_length = 1
 
-        calc_st = DataGridView1.Rows(0).Cells(0).Value
+        year_start = DataGridView1.Rows(0).Cells(0).Value
 
         ' The year count reads every row and counts only increases. Dates must be sorted
         ' ascending. A daily series from 1990-01-01 to 1992-12-31 gives 3.
         For k = 0 To DataGridView1.Rows.Count - 2
 
-            MIN_st = DataGridView1.Rows(k).Cells(0).Value
-            If calc_st.Year < MIN_st.Year Then
+            row_date = DataGridView1.Rows(k).Cells(0).Value
+            If year_start.Year < row_date.Year Then
                 year_length = year_length + 1
-                calc_st = MIN_st
+                year_start = row_date
             End If
 
         Next
@@ -58,17 +54,16 @@ Partial Public Class Form1
 
             DataGridView3.Rows.Clear()
 
-            calc_st = DataGridView1.Rows(0).Cells(0).Value
-            year_first = calc_st.Year
+            year_start = DataGridView1.Rows(0).Cells(0).Value
+            year_first = year_start.Year
             ' Years are taken as consecutive from the first date's year, so pass i2 handles first
             ' year + i2 whether or not the data contains it.
             year_first = year_first + i2
-            year_now = year_first.ToString
 
             For k = 0 To DataGridView1.Rows.Count - 2
 
-                MIN_st = DataGridView1.Rows(k).Cells(0).Value
-                If MIN_st.Year = year_first Then
+                row_date = DataGridView1.Rows(k).Cells(0).Value
+                If row_date.Year = year_first Then
                     DataGridView3.Rows.Add()
                     ' Count - 2 addresses the row just added, because the grid keeps its blank new
                     ' row last.
@@ -91,10 +86,10 @@ Partial Public Class Form1
 
             ' The first copied row's year equals year_first, so this writes the year being
             ' processed.
-            calc_st = DataGridView3.Rows(0).Cells(0).Value
+            year_start = DataGridView3.Rows(0).Cells(0).Value
 
             DataGridView2.Rows.Add()
-            DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(0).Value = calc_st.Year
+            DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(0).Value = year_start.Year
             DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(1).Value = min_val
 
 
@@ -106,7 +101,7 @@ Partial Public Class Form1
         ' ================= MAKE CHART ====================================================
 
 
-        Me.Text = mms
+        Me.Text = h_Caption
         Chart1.Visible = True
         ' Series are rebuilt in a fixed order so indexes 0, 1 and 2 match Error Bounds, Forecast
         ' and the data series.
@@ -148,11 +143,11 @@ Partial Public Class Form1
         ' Forecasting parameters are regression type, period, approximation error and forecast
         ' error. Type 2 is a second-degree polynomial, and the period is one fifth of the year
         ' rows: 24 years forecast 5 ahead (24 * 0.2 = 4.8, rounded to 5).
-        todo = "2," & Math.Round((DataGridView2.Rows.Count - 1) * 0.2) & ",true,false"
+        forecast_params = "2," & Math.Round((DataGridView2.Rows.Count - 1) * 0.2) & ",true,false"
 
         ' Input and output series are found by name, so these strings must match the names passed
         ' to Chart1.Series.Add. Error Bounds gets the upper bound in Y and the lower in Y2.
-        Chart1.DataManipulator.FinancialFormula(DataVisualization.Charting.FinancialFormula.Forecasting, todo.ToString, "Annual Minimum Values:Y", "Forecast:Y,Error Bounds:Y,Error Bounds:Y2")
+        Chart1.DataManipulator.FinancialFormula(DataVisualization.Charting.FinancialFormula.Forecasting, forecast_params, "Annual Minimum Values:Y", "Forecast:Y,Error Bounds:Y,Error Bounds:Y2")
 
 
         Cursor = Cursors.Default
@@ -169,37 +164,33 @@ Partial Public Class Form1
 
         Dim i As Integer ' row pointer ;
         Dim i2 As Integer  ' year pointer ;
-        Dim ii As Integer
 
         Dim k As Integer  ' current row ;
-        Dim kk As Integer
-        Dim MIN_st As DateTime
+        Dim row_date As DateTime
 
         Dim year_first As Integer
         Dim year_length As Integer
 
-        Dim year_now As String
-
-        Dim mms As String = Me.Text
+        Dim h_Caption As String = Me.Text
         Me.Text = "AMn 2.1 - Processing..."
         Cursor = Cursors.WaitCursor
 
-        Dim min_val As Decimal
+        Dim max_val As Decimal
         Dim temp As Decimal
-        Dim calc_st As DateTime
+        Dim year_start As DateTime
 
-        Dim todo As String
+        Dim forecast_params As String
 
         year_length = 1
 
-        calc_st = DataGridView1.Rows(0).Cells(0).Value
+        year_start = DataGridView1.Rows(0).Cells(0).Value
 
         For k = 0 To DataGridView1.Rows.Count - 2
 
-            MIN_st = DataGridView1.Rows(k).Cells(0).Value
-            If calc_st.Year < MIN_st.Year Then
+            row_date = DataGridView1.Rows(k).Cells(0).Value
+            If year_start.Year < row_date.Year Then
                 year_length = year_length + 1
-                calc_st = MIN_st
+                year_start = row_date
             End If
 
         Next
@@ -214,15 +205,14 @@ Partial Public Class Form1
 
             DataGridView3.Rows.Clear()
 
-            calc_st = DataGridView1.Rows(0).Cells(0).Value
-            year_first = calc_st.Year
+            year_start = DataGridView1.Rows(0).Cells(0).Value
+            year_first = year_start.Year
             year_first = year_first + i2
-            year_now = year_first.ToString
 
             For k = 0 To DataGridView1.Rows.Count - 2
 
-                MIN_st = DataGridView1.Rows(k).Cells(0).Value
-                If MIN_st.Year = year_first Then
+                row_date = DataGridView1.Rows(k).Cells(0).Value
+                If row_date.Year = year_first Then
                     DataGridView3.Rows.Add()
                     DataGridView3.Rows(DataGridView3.Rows.Count - 2).Cells(0).Value = DataGridView1.Rows(k).Cells(0).Value
                     DataGridView3.Rows(DataGridView3.Rows.Count - 2).Cells(1).Value = DataGridView1.Rows(k).Cells(1).Value
@@ -230,21 +220,20 @@ Partial Public Class Form1
 
             Next
 
-            min_val = DataGridView3.Rows(0).Cells(1).Value
+            max_val = DataGridView3.Rows(0).Cells(1).Value
 
             For k = 1 To DataGridView3.Rows.Count - 2
                 temp = DataGridView3.Rows(k).Cells(1).Value
-                ' min_val holds the running maximum in this handler.
-                If temp > min_val Then
-                    min_val = temp
+                If temp > max_val Then
+                    max_val = temp
                 End If
             Next
 
-            calc_st = DataGridView3.Rows(0).Cells(0).Value
+            year_start = DataGridView3.Rows(0).Cells(0).Value
 
             DataGridView2.Rows.Add()
-            DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(0).Value = calc_st.Year
-            DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(1).Value = min_val
+            DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(0).Value = year_start.Year
+            DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(1).Value = max_val
 
 
         Next
@@ -254,7 +243,7 @@ Partial Public Class Form1
         ' ================= MAKE CHART ====================================================
 
 
-        Me.Text = mms
+        Me.Text = h_Caption
         Chart1.Visible = True
         Chart1.Series.Clear()
 
@@ -288,9 +277,9 @@ Partial Public Class Form1
 
         ' Same forecast settings as the minimum table: quadratic, one fifth of the year count
         ' ahead.
-        todo = "2," & Math.Round((DataGridView2.Rows.Count - 1) * 0.2) & ",true,false"
+        forecast_params = "2," & Math.Round((DataGridView2.Rows.Count - 1) * 0.2) & ",true,false"
 
-        Chart1.DataManipulator.FinancialFormula(DataVisualization.Charting.FinancialFormula.Forecasting, todo.ToString, "Annual Maximum Values:Y", "Forecast:Y,Error Bounds:Y,Error Bounds:Y2")
+        Chart1.DataManipulator.FinancialFormula(DataVisualization.Charting.FinancialFormula.Forecasting, forecast_params, "Annual Maximum Values:Y", "Forecast:Y,Error Bounds:Y,Error Bounds:Y2")
 
 
         Cursor = Cursors.Default
@@ -304,22 +293,19 @@ Partial Public Class Form1
         On Error Resume Next
 
         Dim i As Integer ' row pointer ;
-        Dim i2 As Integer
-        Dim end_row As Integer
         Dim start_date As DateTime
         Dim nday_val As Decimal
         Dim kk As Integer
 
         Dim n_count As Integer
-        Dim n_summ As Integer
+        Dim decimal_places As Integer
         Dim n_min_value As Decimal
-        Dim n_min_sd As Integer, n_min_ed As Decimal
-        Dim n_check_sum As Decimal
-        Dim n_max_value As Decimal
+        Dim n_min_row As Integer, n_day_min As Decimal
+        Dim n_day_max As Decimal
         Dim nyear_last As Integer
         Dim s_row As Integer
-        Dim todo As String
-        Dim mms As String
+        Dim forecast_params As String
+        Dim h_Caption As String
         Dim k As Integer
 
         ' Cancel or non-numeric text makes the conversion fail. That assignment is skipped,
@@ -332,7 +318,7 @@ Partial Public Class Form1
         End If
 
 
-        mms = Me.Text
+        h_Caption = Me.Text
         Me.Text = "AMn 2.1 - Processing..."
         Cursor = Cursors.WaitCursor
 
@@ -348,7 +334,7 @@ Partial Public Class Form1
 
         ' Decimal places for rounding the AMn column. Math.Round needs this to convert to an
         ' integer from 0 to 28.
-        n_summ = ToolStripStatusLabel2.Text ' need to round
+        decimal_places = ToolStripStatusLabel2.Text ' need to round
 
         DataGridView3.Rows.Clear()
         ' One scratch row per data row. Column 1 will hold the N-day average starting on that row.
@@ -369,7 +355,7 @@ Partial Public Class Form1
 
         ' Tracking starts with the first window as the current minimum.
         n_min_value = DataGridView3.Rows(0).Cells(1).Value
-        n_min_sd = 0
+        n_min_row = 0
 
         start_date = DataGridView1.Rows(0).Cells(0).Value
         nyear_last = start_date.Year
@@ -385,36 +371,36 @@ Partial Public Class Form1
                 With DataGridView2
                     .Rows.Add()
                     .Rows(.Rows.Count - 2).Cells(0).Value = nyear_last
-                    .Rows(.Rows.Count - 2).Cells(1).Value = Math.Round(n_min_value, n_summ)
-                    .Rows(.Rows.Count - 2).Cells(2).Value = DataGridView1.Rows(n_min_sd).Cells(0).Value
-                    .Rows(.Rows.Count - 2).Cells(3).Value = DataGridView1.Rows(n_min_sd + n_count - 1).Cells(0).Value
+                    .Rows(.Rows.Count - 2).Cells(1).Value = Math.Round(n_min_value, decimal_places)
+                    .Rows(.Rows.Count - 2).Cells(2).Value = DataGridView1.Rows(n_min_row).Cells(0).Value
+                    .Rows(.Rows.Count - 2).Cells(3).Value = DataGridView1.Rows(n_min_row + n_count - 1).Cells(0).Value
                 End With
 
                 With DataGridView1
                     ' Daily minimum and maximum inside the winning window, not its average.
-                    n_min_ed = .Rows(n_min_sd).Cells(1).Value
-                    n_max_value = .Rows(n_min_sd).Cells(1).Value
+                    n_day_min = .Rows(n_min_row).Cells(1).Value
+                    n_day_max = .Rows(n_min_row).Cells(1).Value
                     For kk = 1 To n_count - 1
-                        If n_min_ed > .Rows(n_min_sd + kk).Cells(1).Value Then
-                            n_min_ed = .Rows(n_min_sd + kk).Cells(1).Value
+                        If n_day_min > .Rows(n_min_row + kk).Cells(1).Value Then
+                            n_day_min = .Rows(n_min_row + kk).Cells(1).Value
                         End If
-                        If n_max_value < .Rows(n_min_sd + kk).Cells(1).Value Then
-                            n_max_value = .Rows(n_min_sd + kk).Cells(1).Value
+                        If n_day_max < .Rows(n_min_row + kk).Cells(1).Value Then
+                            n_day_max = .Rows(n_min_row + kk).Cells(1).Value
                         End If
                     Next
                 End With
 
-                DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(4).Value = n_min_ed
-                DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(5).Value = n_max_value
+                DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(4).Value = n_day_min
+                DataGridView2.Rows(DataGridView2.Rows.Count - 2).Cells(5).Value = n_day_max
 
                 ' The first window of the new year seeds that year's minimum.
                 n_min_value = DataGridView3.Rows(i).Cells(1).Value
-                n_min_sd = i
+                n_min_row = i
                 nyear_last = start_date.Year
 
             ElseIf n_min_value > DataGridView3.Rows(i).Cells(1).Value Then
                 n_min_value = DataGridView3.Rows(i).Cells(1).Value
-                n_min_sd = i
+                n_min_row = i
             End If
         Next
 
@@ -424,7 +410,7 @@ Partial Public Class Form1
         ' ================= MAKE CHART ====================================================
 
 
-        Me.Text = mms
+        Me.Text = h_Caption
         Chart1.Visible = True
         Chart1.Series.Clear()
 
@@ -461,9 +447,9 @@ Partial Public Class Form1
 
         ' Same forecast settings as the other tables, with the period based on the number of
         ' written years.
-        todo = "2," & Math.Round((DataGridView2.Rows.Count - 1) * 0.2) & ",true,false"
+        forecast_params = "2," & Math.Round((DataGridView2.Rows.Count - 1) * 0.2) & ",true,false"
 
-        Chart1.DataManipulator.FinancialFormula(DataVisualization.Charting.FinancialFormula.Forecasting, todo.ToString, "Annual Minimum N-day Values:Y", "Forecast:Y,Error Bounds:Y,Error Bounds:Y2")
+        Chart1.DataManipulator.FinancialFormula(DataVisualization.Charting.FinancialFormula.Forecasting, forecast_params, "Annual Minimum N-day Values:Y", "Forecast:Y,Error Bounds:Y,Error Bounds:Y2")
 
 
         Cursor = Cursors.Default
