@@ -12,10 +12,10 @@ Partial Public Class Form1
         If step_input < 2 Then MsgBox("Insert correct step value! (2 or higher)", MsgBoxStyle.Critical) : Exit Sub
         ' The caption is kept here so it can be restored after processing.
         Dim h_Caption As String = Me.Text
-        Dim sum_temp, arVal_temp, min_temp, max_temp As Decimal
+        Dim sum_temp, avg_temp, min_temp, max_temp As Decimal
         Dim year_temp As Date
         Dim rec_temp As Integer
-        Dim m_TempYear As Integer
+        Dim run_year As Integer
         Me.Text = "AMn 2.1 - Processing..."
         Me.Cursor = Cursors.WaitCursor
         With Me.DataGridView2 'display datagridview
@@ -32,7 +32,7 @@ Partial Public Class Form1
         End With
         ' The status label text is the number of decimal places used to round AMn. It must parse
         ' as a whole number, and Math.Round on a Decimal accepts 0 to 28.
-        Dim adBatesanganX_input As Integer = Me.ToolStripStatusLabel2.Text
+        Dim decimal_places As Integer = Me.ToolStripStatusLabel2.Text
         Me.DataGridView3.Rows.Clear()
         ' DataGridView3 is only scratch storage for the window averages, with one row per input
         ' row except the trailing one. It is cleared once the results are written.
@@ -47,26 +47,26 @@ Partial Public Class Form1
                 Next
                 Me.DataGridView3.Rows(k).Cells(1).Value = sum_temp / step_input
             Next
-            arVal_temp = Me.DataGridView3.Rows(0).Cells(1).Value
+            avg_temp = Me.DataGridView3.Rows(0).Cells(1).Value
             rec_temp = 0
             year_temp = Me.DataGridView1.Rows(0).Cells(0).Value
-            m_TempYear = year_temp.Year 'begin run year
+            run_year = year_temp.Year 'begin run year
             ' Only windows with step full days before the grid's trailing row are considered. For
             ' example, with Count 367 and step 7 the last start row is 359, and its window ends on
             ' row 365. The loop runs one pass further, to 360.
-            For year_temp1 = 0 To Me.DataGridView1.Rows.Count - step_input
-                year_temp = Me.DataGridView1.Rows(year_temp1).Cells(0).Value 'find year
+            For row_temp = 0 To Me.DataGridView1.Rows.Count - step_input
+                year_temp = Me.DataGridView1.Rows(row_temp).Cells(0).Value 'find year
                 ' A window belongs to the year of its first day, even if it runs into the next
                 ' year. A year's row is written when the first window of a later year is reached,
                 ' or on the pass after the last window, using the best window found up to that
                 ' point.
-                If (year_temp.Year > m_TempYear Or year_temp1 = Me.DataGridView1.Rows.Count - step_input) And m_TempYear > 0 And year_temp1 > 0 Then
+                If (year_temp.Year > run_year Or row_temp = Me.DataGridView1.Rows.Count - step_input) And run_year > 0 And row_temp > 0 Then
                     With Me.DataGridView2
                         .Rows.Add()
                         ' Rows.Count - 2 addresses the row just added, which assumes the grid
                         ' keeps a blank entry row last. Every write in this block relies on that.
-                        .Rows(.Rows.Count - 2).Cells(0).Value = m_TempYear
-                        .Rows(.Rows.Count - 2).Cells(1).Value = Math.Round(arVal_temp, adBatesanganX_input)
+                        .Rows(.Rows.Count - 2).Cells(0).Value = run_year
+                        .Rows(.Rows.Count - 2).Cells(1).Value = Math.Round(avg_temp, decimal_places)
                         .Rows(.Rows.Count - 2).Cells(2).Value = Me.DataGridView1.Rows(rec_temp).Cells(0).Value
                         ' The end date is the last day of the winning window, step - 1 rows after
                         ' its start.
@@ -91,12 +91,12 @@ Partial Public Class Form1
 
                     ' Seeds the new year with its own first window, so a maximum never carries
                     ' over from the previous year.
-                    arVal_temp = Me.DataGridView3.Rows(year_temp1).Cells(1).Value
-                    rec_temp = year_temp1
-                    m_TempYear = year_temp.Year
-                ElseIf arVal_temp < Me.DataGridView3.Rows(year_temp1).Cells(1).Value Then
-                    arVal_temp = Me.DataGridView3.Rows(year_temp1).Cells(1).Value
-                    rec_temp = year_temp1
+                    avg_temp = Me.DataGridView3.Rows(row_temp).Cells(1).Value
+                    rec_temp = row_temp
+                    run_year = year_temp.Year
+                ElseIf avg_temp < Me.DataGridView3.Rows(row_temp).Cells(1).Value Then
+                    avg_temp = Me.DataGridView3.Rows(row_temp).Cells(1).Value
+                    rec_temp = row_temp
                 End If
             Next
         End With
@@ -140,14 +140,14 @@ Partial Public Class Form1
                 If .Rows(i).Cells(1).Value * 1 > 0 Then ' if no data, then don't add
                     ' Each point goes in after the ones before it with the year text as X, so the
                     ' chart order follows the table order.
-                    Chart1.Series(2).Points.InsertXY(Chart1.Series(2).Points.Count, .Rows(i).Cells(0).Value.ToString, (.Rows(i).Cells(1).Value.ToString))
+                    Chart1.Series(2).Points.InsertXY(Chart1.Series(2).Points.Count, .Rows(i).Cells(0).Value.ToString, .Rows(i).Cells(1).Value.ToString)
                 End If
             Next
         End With
 
 
         ' Selecting 20% for calculating forcast + optimistic + pessimistic
-        Dim m_precent20Percent As String = "2," & CStr(Math.Round((Me.DataGridView2.Rows.Count - 1) * 0.2)) & ",true,false"
+        Dim forecast_params As String = "2," & Math.Round((Me.DataGridView2.Rows.Count - 1) * 0.2) & ",true,false"
 
         ' The Forecasting formula reads the Y values of "Annual Maximum N-day Values" and writes
         ' into "Forecast" and into both Y values of "Error Bounds", so the three series names
@@ -155,7 +155,7 @@ Partial Public Class Form1
         ' then a period of 20% of the result rows not counting the trailing row, then the two
         ' error flags. For example, 30 years gives 6 forecast points and 12 years gives 2.4, which
         ' rounds to 2. Math.Round on a Double rounds halves to even.
-        Chart1.DataManipulator.FinancialFormula(FinancialFormula.Forecasting, m_precent20Percent.ToString, "Annual Maximum N-day Values:Y", "Forecast:Y,Error Bounds:Y,Error Bounds:Y2")
+        Chart1.DataManipulator.FinancialFormula(FinancialFormula.Forecasting, forecast_params, "Annual Maximum N-day Values:Y", "Forecast:Y,Error Bounds:Y,Error Bounds:Y2")
         Me.Cursor = Cursors.Default
 
         ' The run ends on the result table view so the new rows are visible.
@@ -167,7 +167,7 @@ Partial Public Class Form1
         Dim step_input As Integer = InputBox("Insert the step.")
         If step_input < 2 Then MsgBox("Insert correct step value! (2 or higher)", MsgBoxStyle.Critical) : Exit Sub
         Dim h_Caption As String = Me.Text
-        Dim sum_temp, arVal_temp, min_temp, max_temp As Decimal
+        Dim sum_temp, avg_temp, min_temp, max_temp As Decimal
         Dim rec_temp As Integer
         Me.Text = "AMn 2.1 - Processing..."
         Me.Cursor = Cursors.WaitCursor
@@ -180,7 +180,7 @@ Partial Public Class Form1
             .Columns.Add("X", "Min")
             .Columns.Add("X", "Max")
         End With
-        Dim adBatesanganX_input As Integer = Me.ToolStripStatusLabel2.Text
+        Dim decimal_places As Integer = Me.ToolStripStatusLabel2.Text
         Me.DataGridView3.Rows.Clear()
         Me.DataGridView3.Rows.Add(Me.DataGridView1.Rows.Count - 1)
         With Me.DataGridView1
@@ -191,14 +191,14 @@ Partial Public Class Form1
                 Next
                 Me.DataGridView3.Rows(k).Cells(1).Value = sum_temp / step_input
             Next
-            arVal_temp = Me.DataGridView3.Rows(0).Cells(1).Value
+            avg_temp = Me.DataGridView3.Rows(0).Cells(1).Value
             rec_temp = 0
             With Me.DataGridView3
                 ' Only windows with step full days are scanned. The strict comparison keeps the
                 ' earliest window when minima tie.
                 For i = 1 To .Rows.Count - (step_input + 1)
-                    If arVal_temp > .Rows(i).Cells(1).Value Then
-                        arVal_temp = .Rows(i).Cells(1).Value
+                    If avg_temp > .Rows(i).Cells(1).Value Then
+                        avg_temp = .Rows(i).Cells(1).Value
                         rec_temp = i
                     End If
                 Next
@@ -209,7 +209,7 @@ Partial Public Class Form1
                 ' rounded average, then the lowest and highest daily flow inside it.
                 .Rows(.Rows.Count - 2).Cells(0).Value = Me.DataGridView1.Rows(rec_temp).Cells(0).Value
                 .Rows(.Rows.Count - 2).Cells(1).Value = Me.DataGridView1.Rows(rec_temp + step_input - 1).Cells(0).Value
-                .Rows(.Rows.Count - 2).Cells(2).Value = Math.Round(arVal_temp, adBatesanganX_input)
+                .Rows(.Rows.Count - 2).Cells(2).Value = Math.Round(avg_temp, decimal_places)
             End With
             With Me.DataGridView1
                 min_temp = .Rows(rec_temp).Cells(1).Value
@@ -244,7 +244,7 @@ Partial Public Class Form1
         Dim step_input As Integer = InputBox("Insert the step.")
         If step_input < 2 Then MsgBox("Insert correct step value! (2 or higher)", MsgBoxStyle.Critical) : Exit Sub
         Dim h_Caption As String = Me.Text
-        Dim sum_temp, arVal_temp, min_temp, max_temp As Decimal
+        Dim sum_temp, avg_temp, min_temp, max_temp As Decimal
         Dim rec_temp As Integer
         Me.Text = "AMn 2.1 - Processing..."
         Me.Cursor = Cursors.WaitCursor
@@ -257,7 +257,7 @@ Partial Public Class Form1
             .Columns.Add("X", "Min")
             .Columns.Add("X", "Max")
         End With
-        Dim adBatesanganX_input As Integer = Me.ToolStripStatusLabel2.Text
+        Dim decimal_places As Integer = Me.ToolStripStatusLabel2.Text
         Me.DataGridView3.Rows.Clear()
         Me.DataGridView3.Rows.Add(Me.DataGridView1.Rows.Count - 1)
         With Me.DataGridView1
@@ -268,14 +268,14 @@ Partial Public Class Form1
                 Next
                 Me.DataGridView3.Rows(k).Cells(1).Value = sum_temp / step_input
             Next
-            arVal_temp = Me.DataGridView3.Rows(0).Cells(1).Value
+            avg_temp = Me.DataGridView3.Rows(0).Cells(1).Value
             rec_temp = 0
             With Me.DataGridView3
                 ' Only windows with step full days are scanned. The strict comparison keeps the
                 ' earliest window when maxima tie.
                 For i = 1 To .Rows.Count - (step_input + 1)
-                    If arVal_temp < .Rows(i).Cells(1).Value Then
-                        arVal_temp = .Rows(i).Cells(1).Value
+                    If avg_temp < .Rows(i).Cells(1).Value Then
+                        avg_temp = .Rows(i).Cells(1).Value
                         rec_temp = i
                     End If
                 Next
@@ -286,7 +286,7 @@ Partial Public Class Form1
                 ' rounded average, then the lowest and highest daily flow inside it.
                 .Rows(.Rows.Count - 2).Cells(0).Value = Me.DataGridView1.Rows(rec_temp).Cells(0).Value
                 .Rows(.Rows.Count - 2).Cells(1).Value = Me.DataGridView1.Rows(rec_temp + step_input - 1).Cells(0).Value
-                .Rows(.Rows.Count - 2).Cells(2).Value = Math.Round(arVal_temp, adBatesanganX_input)
+                .Rows(.Rows.Count - 2).Cells(2).Value = Math.Round(avg_temp, decimal_places)
             End With
             With Me.DataGridView1
                 min_temp = .Rows(rec_temp).Cells(1).Value
@@ -320,7 +320,6 @@ Partial Public Class Form1
     Private Sub SaveResultToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveResultToolStripMenuItem.Click
         On Error Resume Next
         Me.Cursor = Cursors.WaitCursor
-        On Error Resume Next
         Dim o_tempColumn, o_tempRec As Integer
         Dim o_temp As String
         Dim Output_temp As StreamWriter
@@ -337,7 +336,6 @@ Partial Public Class Form1
         ' An empty file name means the dialog was cancelled, and nothing is written.
         If saveF.FileName <> "" Then
             Me.Text = "AMn 2.1 - Processing..."
-            Dim h_Caption As String = Me.Text
             ' Deleting first makes AppendText start from an empty file, so saving always replaces
             ' an existing file rather than adding to it.
             If System.IO.File.Exists(saveF.FileName) = True Then
@@ -363,7 +361,7 @@ Partial Public Class Form1
             Output_temp.Close()
         End If
         ' The caption is reset from the opened data file name whether or not anything was saved.
-        Me.Text = "AMn 2.1 - " & Path.GetFileNameWithoutExtension(Me.OpenFileDialog1.FileName.ToString)
+        Me.Text = "AMn 2.1 - " & Path.GetFileNameWithoutExtension(Me.OpenFileDialog1.FileName)
         Me.Cursor = Cursors.Default
         saveF.Dispose()
     End Sub
@@ -471,7 +469,7 @@ Partial Public Class Form1
     Private Sub UsersManualToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UsersManualToolStripMenuItem.Click
         ' The manual must sit next to the executable. Windows accepts the "/" separator in this
         ' path.
-        Dim u_path As String = My.Application.Info.DirectoryPath.ToString & "/AMn 2.1 - User's Manual.pdf"
+        Dim u_path As String = My.Application.Info.DirectoryPath & "/AMn 2.1 - User's Manual.pdf"
 
         If System.IO.File.Exists(u_path) Then
             ' Opens the PDF with whatever program Windows associates with that file type.
