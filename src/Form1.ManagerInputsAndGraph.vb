@@ -10,8 +10,8 @@ Partial Public Class Form1
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Under Resume Next a failing step is skipped and the loop goes on with the next file.
         On Error Resume Next
-        Dim Varta As Integer
-        Dim Varte() As String
+        Dim varRow As Integer
+        Dim varParts() As String
         OpenFileDialog1.Filter = "Text Files (*.txt)|*.txt"
         OpenFileDialog1.Title = "AMn"
         OpenFileDialog1.Multiselect = True
@@ -23,20 +23,19 @@ Partial Public Class Form1
                 DataGridView5.Rows.Add()
                 ' Count - 2 expects the grid to keep an empty new-row entry last, with the added
                 ' row just before it.
-                Varta = DataGridView5.Rows.Count - 2
-                DataGridView5.Rows(Varta).Cells(0).Value = item
-                Varte = Split(item, Path.DirectorySeparatorChar)
+                varRow = DataGridView5.Rows.Count - 2
+                DataGridView5.Rows(varRow).Cells(0).Value = item
+                varParts = Split(item, Path.DirectorySeparatorChar)
                 ' The output name is "Out_" plus the last path segment, and the folder derivation
                 ' below depends on that prefix length.
-                DataGridView5.Rows(Varta).Cells(2).Value = "Out_" & Varte(UBound(Varte))
-                Dim VarOT As String = DataGridView5.Rows(Varta).Cells(2).Value
-                Dim Varhe As String = DataGridView5.Rows(Varta).Cells(0).Value
-                Dim str As String = Varhe
+                DataGridView5.Rows(varRow).Cells(2).Value = "Out_" & varParts(UBound(varParts))
+                Dim varOutName As String = DataGridView5.Rows(varRow).Cells(2).Value
+                Dim varInPath As String = DataGridView5.Rows(varRow).Cells(0).Value
                 ' The folder is cut from the full path by the length of the output name less its
                 ' 4-character "Out_" prefix, keeping the trailing path separator. For
                 ' "C:\data\a.txt" (13) and "Out_a.txt" (9), 13 - 9 + 4 = 8 gives "C:\data\".
-                DataGridView5.Rows(Varta).Cells(1).Value = str.Substring(0, Varhe.Length - VarOT.Length + 4)
-                DataGridView5.Rows(Varta).Selected = True
+                DataGridView5.Rows(varRow).Cells(1).Value = varInPath.Substring(0, varInPath.Length - varOutName.Length + 4)
+                DataGridView5.Rows(varRow).Selected = True
             Next
         End If
         ' The dialog is shared with the cell double-click, so it goes back to single selection.
@@ -56,25 +55,23 @@ Partial Public Class Form1
             ' Cancel leaves the row as it was.
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             DataGridView5.Rows(varRow).Cells(0).Value = OpenFileDialog1.FileName
-            Dim str As String
-            Dim Varte() As String
-            Varte = Split(OpenFileDialog1.FileName.ToString, Path.DirectorySeparatorChar)
-            DataGridView5.Rows(varRow).Cells(2).Value = "Out_" & Varte(UBound(Varte))
-            Dim g As String = OpenFileDialog1.FileName
-            Dim g1 As String = DataGridView5.Rows(varRow).Cells(2).Value
-            str = g
+            Dim varParts() As String
+            varParts = Split(OpenFileDialog1.FileName, Path.DirectorySeparatorChar)
+            DataGridView5.Rows(varRow).Cells(2).Value = "Out_" & varParts(UBound(varParts))
+            Dim varInPath As String = OpenFileDialog1.FileName
+            Dim varOutName As String = DataGridView5.Rows(varRow).Cells(2).Value
             ' Same derivation as in the file picker: path length minus the output name length plus
             ' 4 leaves the folder with its path separator.
-            DataGridView5.Rows(varRow).Cells(1).Value = str.Substring(0, g.Length - g1.Length + 4)
+            DataGridView5.Rows(varRow).Cells(1).Value = varInPath.Substring(0, varInPath.Length - varOutName.Length + 4)
         ElseIf varColumn = 1 Then
             If DataGridView5.Rows(varRow).Cells(1).Value <> "" Then
                 FolderBrowserDialog1.SelectedPath = DataGridView5.Rows(varRow).Cells(1).Value
             End If
             If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            Dim t1 As String = FolderBrowserDialog1.SelectedPath
+            Dim varFolder As String = FolderBrowserDialog1.SelectedPath
             ' The folder always ends with the path separator, matching the folder derived from the
             ' file path.
-            DataGridView5.Rows(varRow).Cells(1).Value = t1 & Path.DirectorySeparatorChar
+            DataGridView5.Rows(varRow).Cells(1).Value = varFolder & Path.DirectorySeparatorChar
         End If
         DataGridView5.SelectAll()
         DataGridView5.Select()
@@ -88,7 +85,7 @@ Partial Public Class Form1
         Dim Out_Path As String = FolderBrowserDialog1.SelectedPath
         If Not Out_Path = "" Then
             ' The upper bound Count - 2 leaves out the grid's last row, the empty new-row entry.
-            For i As Integer = 0 To DataGridView5.Rows.Count - 2 Step +1
+            For i As Integer = 0 To DataGridView5.Rows.Count - 2
                 DataGridView5.Rows(i).Cells(1).Value = Out_Path & Path.DirectorySeparatorChar
             Next
             DataGridView5.SelectAll()
@@ -105,7 +102,7 @@ Partial Public Class Form1
         Dim Out_File As String = InputBox("Insert the Output File Name.")
         If Not Out_File = "" Then
             ' The upper bound Count - 2 leaves out the grid's last row, as in the folder autofill.
-            For i As Integer = 0 To DataGridView5.Rows.Count - 2 Step +1
+            For i As Integer = 0 To DataGridView5.Rows.Count - 2
                 DataGridView5.Rows(i).Cells(2).Value = Out_File
             Next
             DataGridView5.SelectAll()
@@ -152,7 +149,7 @@ Partial Public Class Form1
         Dim n As Decimal = InputBox("Insert the Output File Name.")
         ' An N-day window needs N of at least 2.
         If Not n < 2 Then
-            For i As Integer = 0 To DataGridView5.Rows.Count - 2 Step +1
+            For i As Integer = 0 To DataGridView5.Rows.Count - 2
                 DataGridView5.Rows(i).Cells(3).Value = n
             Next
             DataGridView5.SelectAll()
@@ -174,11 +171,11 @@ Partial Public Class Form1
         SaveFileDialog1.ShowDialog()
         ' Only the extensions listed below, in any case, write a file, and any other extension
         ' saves nothing.
-        Var_Chart_ext = Path.GetExtension(SaveFileDialog1.FileName.ToString).ToLower
+        Var_Chart_ext = Path.GetExtension(SaveFileDialog1.FileName).ToLower
         If Not SaveFileDialog1.FileName = "" Then
             ' Resume Next still reaches the cursor reset below if saving fails.
             Cursor = Cursors.WaitCursor
-            Select Case Var_Chart_ext.ToString
+            Select Case Var_Chart_ext
                 Case ".bmp"
                     Chart1.SaveImage(SaveFileDialog1.FileName, ChartImageFormat.Bmp)
                 Case ".emf"
@@ -240,7 +237,7 @@ Partial Public Class Form1
 
     Private Sub ToolStripStatusLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusLabel1.Click
         On Error Resume Next
-        Dim m As Integer = InputBox("Insert of the decimal places number. (higher or equal 0 and lower or equal 10)", "Decimal Places Number", CStr(2))
+        Dim m As Integer = InputBox("Insert of the decimal places number. (higher or equal 0 and lower or equal 10)", "Decimal Places Number", "2")
         ' Accepted range is 0 to 10 inclusive, and the label keeps its old value otherwise.
         If m < 0 Or m > 10 Then
             MsgBox("Incorrect number of decimal places.", MsgBoxStyle.Exclamation)
@@ -252,7 +249,7 @@ Partial Public Class Form1
 
     Private Sub ToolStripStatusLabel2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusLabel2.Click
         On Error Resume Next
-        Dim m As Integer = InputBox("Insert of the decimal places number. (higher or equal 0 and lower or equal 10)", "Decimal Places Number", CStr(2))
+        Dim m As Integer = InputBox("Insert of the decimal places number. (higher or equal 0 and lower or equal 10)", "Decimal Places Number", "2")
         ' Same 0 to 10 rule as the first decimal-places label.
         If m < 0 Or m > 10 Then
             MsgBox("Incorrect number of decimal places.", MsgBoxStyle.Exclamation)
