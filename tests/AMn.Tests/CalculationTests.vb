@@ -1,4 +1,4 @@
-' Jobs 5 to 12: the eight calculations of the Processing menu.
+' The eight calculations of the Processing menu.
 Public Class CalculationTests
     ' Three years of daily flows, 1990 to 1992.
     Private Shared ReadOnly Days As Date() = Enumerable.Range(0, 1096).Select(Function(d) #1/1/1990#.AddDays(d)).ToArray()

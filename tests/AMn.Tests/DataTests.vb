@@ -1,4 +1,4 @@
-' Jobs 1 to 4 and 13: the start, opening and closing data, closing the program, saving the result.
+' The start, opening and closing data, closing the program, saving the result.
 Public Class DataTests
 
     <Fact>

@@ -1,4 +1,4 @@
-' Jobs 14 to 17: the views, and the graph's tools.
+' The views, and the graph's tools.
 Public Class GraphTests
 
     Private Shared Sub AnnualMinimum(form As AMn.Form1)

@@ -1,4 +1,4 @@
-' Jobs 18 to 20: decimal places, the user's manual and the About window.
+' Decimal places, the user's manual and the About window.
 Public Class HelpTests
 
     <Fact>

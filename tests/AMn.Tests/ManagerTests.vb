@@ -1,4 +1,4 @@
-' Jobs 21 and 22: the Calculation Manager's batch list, and the batch run.
+' The Calculation Manager's batch list, and the batch run.
 Public Class ManagerTests
 
     ' Picks files in the open dialog as a person does: into their folder, then their names.
